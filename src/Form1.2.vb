@@ -4,15 +4,6 @@ Imports System.Runtime.InteropServices
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Declare Auto Function GetShortPathName Lib "kernel32.dll" ( _
-    ByVal lpszLongPath As String, _
-    ByVal lpszShortPath As System.Text.StringBuilder, _
-    ByVal cchBuffer As Integer) As Integer
-    Private Declare Auto Function GetWindowLong Lib "user32" ( _
-          ByVal hwnd As IntPtr, ByVal nIndex As Integer) As Integer
-
-    Private Const WS_VSCROLL As Integer = &H200000
-
 
     ''' <summary>
     ''' The buffer holds 255 characters, and its capacity is passed as the length limit.

@@ -3,8 +3,6 @@ Imports System.IO
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Const WM_CHANGEUISTATE = &H127
-
     ''' <summary>
     ''' Loads image.png from tmp, applies a transform (1 flip X, 2 flip Y, 3 rotate 90, 4 rotate
     ''' 270; any other id leaves it unchanged) and saves the result as image0.png. Bitmap.FromFile

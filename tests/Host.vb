@@ -1,0 +1,96 @@
+Imports System.Threading
+
+''' <summary>
+''' What the tests share: the program's main window as the program makes it (the default instance
+''' My.Forms.Form1, which Form3 reaches too), a message pump, answers to modal dialogs from a timer,
+''' and the folders of the host stand-ins that tests/run starts them in.
+''' </summary>
+Module Host
+    ''' <summary>tmp as stubs/start sets it, "root/C:/tmp".</summary>
+    Public ReadOnly Tmp As String = Environ("tmp")
+    Public ReadOnly Installed As String = Split(Tmp, ":")(0) & ":/VelmeRel/AVC Professional"
+    Public ReadOnly Converted As String = Installed & "/Converted files"
+
+    ''' <summary>Clears the program's settings and the overlay images, as on a first start.</summary>
+    Sub Reset()
+        On Error Resume Next
+        DeleteSetting("VELMEREL")
+        Kill(Tmp & "/image*.png")
+    End Sub
+
+    ''' <summary>Opens a new main window as the program does, on the settings stored now.</summary>
+    Function Start() As avcpro32.Form1
+        ' Disposing the old window, unlike closing it, never reaches Timer5, which ends the process.
+        Global.avcpro32.My.MyProject.Forms.Form1 = Nothing
+        Dim form As avcpro32.Form1 = Global.avcpro32.My.MyProject.Forms.Form1
+        form.Show()
+        Pump(100)
+        Return form
+    End Function
+
+    Sub Pump(ByVal milliseconds As Integer)
+        Dim until As Date = Now.AddMilliseconds(milliseconds)
+        Do
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop While Now < until
+    End Sub
+
+    Function WaitFor(ByVal done As Func(Of Boolean), Optional ByVal seconds As Integer = 60) As Boolean
+        Dim until As Date = Now.AddSeconds(seconds)
+        Do Until done()
+            If Now > until Then Return False
+            Pump(50)
+        Loop
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Answers the next window whose title starts with title, once it shows: answer runs from a
+    ''' timer, so it reaches a modal dialog opened after this call.
+    ''' </summary>
+    Sub Answer(ByVal title As String, ByVal answer As Action(Of Form))
+        Dim timer As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   For Each form As Form In Application.OpenForms
+                                       If form.Visible AndAlso form.Text.StartsWith(title) Then
+                                           timer.Stop()
+                                           answer(form)
+                                           Exit For
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+    End Sub
+
+    ''' <summary>Presses the button labelled text in form, as a user would.</summary>
+    Sub Press(ByVal form As Form, ByVal text As String)
+        For Each control As Control In form.Controls
+            If TypeOf control Is Button AndAlso control.Text.Replace("&", "") = text Then
+                CType(control, Button).PerformClick()
+                Exit Sub
+            End If
+        Next
+        Throw New ArgumentException("no button " & text & " in " & form.Text)
+    End Sub
+
+    ''' <summary>Answers the next file dialog by typing the files' paths and pressing Open.</summary>
+    Sub Pick(ByVal ParamArray files As String())
+        Answer("Open", Sub(dialog)
+                           For Each control As Control In dialog.Controls
+                               If TypeOf control Is ComboBox AndAlso CType(control, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then
+                                   control.Text = If(files.Length = 1, files(0), """" & String.Join(""" """, files) & """")
+                               End If
+                           Next
+                           Press(dialog, "Open")
+                       End Sub)
+    End Sub
+
+    ''' <summary>Makes a short clip (or any file ffmpeg writes) in tmp\clips with ffmpeg's lavfi input.</summary>
+    Function Clip(ByVal name As String, Optional ByVal input As String = "-f lavfi -i color=black:size=320x240:rate=25 -f lavfi -i sine", Optional ByVal seconds As Integer = 3) As String
+        Dim path As String = Tmp & "/clips/" & name
+        Directory.CreateDirectory(Tmp & "/clips")
+        Process.Start("ffmpeg", "-v error -y " & input & " -t " & seconds & " """ & path & """").WaitForExit()
+        Return path
+    End Function
+End Module
