@@ -2,12 +2,15 @@
  * Stand-in for the Windows host's file system and kernel32, loaded into mono with LD_PRELOAD.
  *
  * - A path holding a backslash, as the program builds them ("C:\VelmeRel\..."), has every
- *   backslash turned into "/", and each name in it is matched without regard to case, as
- *   Windows does. Paths without a backslash pass unchanged.
+ *   backslash turned into "/"; in it, and in any path on the stand-in drive (a folder named like
+ *   "C:", which MONO_IOMAP may have turned into slashes already), each name is matched without
+ *   regard to case, as Windows does. Other paths pass unchanged.
  * - A .bat file passes the execute check and runs with /bin/sh, its CR line ends dropped and
  *   %% read as %, as cmd.exe would.
  * - GetShortPathName (kernel32): Linux has no 8.3 names, so the long path is copied back, as
  *   Windows does on a volume without short names.
+ * - The shell's opening of a URL, a folder or a document (Process.Start): Mono 6.8 finds
+ *   xdg-open for it but never runs it, so inside mono this hands the name to xdg-open itself.
  */
 #define _GNU_SOURCE
 #include <dirent.h>
@@ -20,17 +23,73 @@
 #include <string.h>
 #include <strings.h>
 #include <sys/stat.h>
+#include <sys/wait.h>
 #include <unistd.h>
 
 #define REAL(name) static __typeof__(name) *real_##name; \
     if (!real_##name) real_##name = (__typeof__(name) *)dlsym(RTLD_NEXT, #name)
 
-/* Returns path, or its Linux form in buf when it holds a backslash. */
+/* What Process.ShellExecuteEx_internal fills in: the process handle and id. */
+typedef struct { void *process_handle; int pid; } ProcInfo;
+
+#define MONO(ret, name, ...) ret (*name)(__VA_ARGS__) = (ret (*)(__VA_ARGS__))dlsym(RTLD_DEFAULT, #name)
+
+/* Process.Start of a file, folder or URL with UseShellExecute: runs "xdg-open name [arguments]". */
+static unsigned char shell_execute(void *info, ProcInfo *result)
+{
+    MONO(void *, mono_object_get_class, void *);
+    MONO(void *, mono_class_get_property_from_name, void *, const char *);
+    MONO(void *, mono_property_get_value, void *, void *, void **, void **);
+    MONO(char *, mono_string_to_utf8, void *);
+    void *klass = mono_object_get_class(info);
+    void *name = mono_property_get_value(mono_class_get_property_from_name(klass, "FileName"), info, NULL, NULL);
+    void *arguments = mono_property_get_value(mono_class_get_property_from_name(klass, "Arguments"), info, NULL, NULL);
+    char *argv[] = { "xdg-open", mono_string_to_utf8(name), arguments ? mono_string_to_utf8(arguments) : NULL, NULL };
+    if (argv[2] && !*argv[2]) argv[2] = NULL;
+    int status = -1;
+    pid_t pid = fork();
+    if (pid == 0) {
+        execvp(argv[0], argv);
+        _exit(127);
+    }
+    if (pid > 0) waitpid(pid, &status, 0);
+    result->process_handle = (void *)-1;
+    result->pid = status == 0 ? pid : -2; /* ERROR_FILE_NOT_FOUND, as Mono gives */
+    return status == 0;
+}
+
+/* Inside mono, once its runtime is up, puts shell_execute in place of Mono's own. */
+static void shell(void)
+{
+    static int done;
+    if (done) return;
+    MONO(void *, mono_get_root_domain, void);
+    MONO(void, mono_add_internal_call, const char *, const void *);
+    if (!mono_get_root_domain || !mono_add_internal_call) {
+        done = 1;
+    } else if (mono_get_root_domain()) {
+        mono_add_internal_call("System.Diagnostics.Process::ShellExecuteEx_internal", (const void *)shell_execute);
+        done = 1;
+    }
+}
+
+/* Whether path holds a name like "C:" (a drive) or a backslash. */
+static int windows(const char *path)
+{
+    for (const char *p = path; *p; p++)
+        if (*p == '\\' || (p - path >= 2 && *p == ':' && (p[-2] == '/' || p[-2] == '\\')
+                && ((p[-1] | 32) >= 'a' && (p[-1] | 32) <= 'z') && (p[1] == '/' || p[1] == '\\' || !p[1])))
+            return 1;
+    return 0;
+}
+
+/* Returns path, or its Linux form in buf when it is a Windows path. */
 static const char *winpath(const char *path, char *buf)
 {
     REAL(opendir);
     REAL(access);
-    if (!path || !strchr(path, '\\') || strlen(path) >= PATH_MAX)
+    shell();
+    if (!path || strlen(path) >= PATH_MAX || !windows(path))
         return path;
     size_t n = 0;
     for (const char *p = path; *p; p++)
@@ -96,6 +155,7 @@ PATH1(int, chmod, (const char *path, mode_t mode), (path, mode))
 PATH1(int, chdir, (const char *path), (path))
 PATH1(DIR *, opendir, (const char *path), (path))
 PATH1(char *, realpath, (const char *path, char *resolved), (path, resolved))
+PATH1(ssize_t, readlink, (const char *path, char *out, size_t size), (path, out, size))
 
 int access(const char *path, int mode)
 {
@@ -134,6 +194,14 @@ int rename(const char *from, const char *to)
     REAL(rename);
     char b1[PATH_MAX], b2[PATH_MAX];
     return real_rename(winpath(from, b1), winpath(to, b2));
+}
+
+/* Mono moves a file with link and unlink. */
+int link(const char *from, const char *to)
+{
+    REAL(link);
+    char b1[PATH_MAX], b2[PATH_MAX];
+    return real_link(winpath(from, b1), winpath(to, b2));
 }
 
 int execve(const char *path, char *const argv[], char *const envp[])
