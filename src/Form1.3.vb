@@ -292,7 +292,7 @@ Partial Public Class Form1
                     Dim aryFi As IO.FileInfo() = di.GetFiles()
                     Dim fi As IO.FileInfo
                     For Each fi In aryFi
-                        File.Move(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\temp\" & fi.ToString, Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted Files\" & Path.GetFileNameWithoutExtension(file2) & "-" & Path.GetFileNameWithoutExtension(file1) & "\" & fi.ToString)
+                        File.Move(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\temp\" & fi.Name, Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted Files\" & Path.GetFileNameWithoutExtension(file2) & "-" & Path.GetFileNameWithoutExtension(file1) & "\" & fi.Name)
                     Next fi
                     Label2.Text = "-1"
                 End If
@@ -306,7 +306,7 @@ Partial Public Class Form1
                     ' Files are deleted one by one first because Directory.Delete without the
                     ' recursive flag throws on a non-empty folder. This cleanup must run after the
                     ' moves above, or the output would be lost.
-                    File.Delete(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\temp\" & fi0.ToString)
+                    File.Delete(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\temp\" & fi0.Name)
                 Next fi0
                 IO.Directory.Delete(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\temp")
                 Exit Sub

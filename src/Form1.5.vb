@@ -223,7 +223,7 @@ Partial Public Class Form1
         Dim aryFi As IO.FileInfo() = di.GetFiles()
         Dim fi As IO.FileInfo
         For Each fi In aryFi
-            File.Delete(Split(Environ("temp"), ":")(0) + ":\VelmeRel\AVC Professional\Converted files\temp\" + fi.ToString)
+            File.Delete(Split(Environ("temp"), ":")(0) + ":\VelmeRel\AVC Professional\Converted files\temp\" + fi.Name)
         Next
 
         ' Directory.Delete without recursion needs an empty folder. The loop above removes files
@@ -279,7 +279,7 @@ Partial Public Class Form1
             Dim aryFi As IO.FileInfo() = di.GetFiles()
             Dim fi As IO.FileInfo
             For Each fi In aryFi
-                File.Delete(Split(Environ("temp"), ":")(0) + ":\VelmeRel\AVC Professional\Converted files\temp\" + fi.ToString)
+                File.Delete(Split(Environ("temp"), ":")(0) + ":\VelmeRel\AVC Professional\Converted files\temp\" + fi.Name)
             Next
 
             Directory.Delete(Split(Environ("temp"), ":")(0) + ":\VelmeRel\AVC Professional\Converted files\temp")

@@ -407,13 +407,13 @@ Partial Public Class Form1
             Dim arrFil() As IO.FileInfo = diri.GetFiles()
             Dim fili As IO.FileInfo
             For Each fili In arrFil
-                IO.File.Delete(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\temp\" & fili.ToString)
+                IO.File.Delete(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\temp\" & fili.Name)
             Next
             IO.Directory.Delete(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\temp")
             diri = New IO.DirectoryInfo(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files")
             arrFil = diri.GetFiles()
             For Each fili In arrFil
-                IO.File.Delete(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\" & fili.ToString)
+                IO.File.Delete(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\" & fili.Name)
             Next
             IO.Directory.Delete(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files")
 
