@@ -46,14 +46,14 @@ Module Host
     End Function
 
     ''' <summary>
-    ''' Answers the next window whose title starts with title, once it shows: answer runs from a
-    ''' timer, so it reaches a modal dialog opened after this call.
+    ''' Answers the next window other than the main one whose title starts with title, once it
+    ''' shows: answer runs from a timer, so it reaches a modal dialog opened after this call.
     ''' </summary>
     Sub Answer(ByVal title As String, ByVal answer As Action(Of Form))
         Dim timer As New System.Windows.Forms.Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
                                    For Each form As Form In Application.OpenForms
-                                       If form.Visible AndAlso form.Text.StartsWith(title) Then
+                                       If form.Visible AndAlso form.Text.StartsWith(title) AndAlso TypeOf form IsNot avcpro32.Form1 Then
                                            timer.Stop()
                                            answer(form)
                                            Exit For
@@ -74,6 +74,11 @@ Module Host
         Throw New ArgumentException("no button " & text & " in " & form.Text)
     End Sub
 
+    ''' <summary>The text of a message box, which Mono draws and keeps in its msgbox_text.</summary>
+    Function Message(ByVal box As Form) As String
+        Return CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(box))
+    End Function
+
     ''' <summary>Answers the next file dialog by typing the files' paths and pressing Open.</summary>
     Sub Pick(ByVal ParamArray files As String())
         Answer("Open", Sub(dialog)
@@ -86,11 +91,27 @@ Module Host
                        End Sub)
     End Sub
 
-    ''' <summary>Makes a short clip (or any file ffmpeg writes) in tmp\clips with ffmpeg's lavfi input.</summary>
-    Function Clip(ByVal name As String, Optional ByVal input As String = "-f lavfi -i color=black:size=320x240:rate=25 -f lavfi -i sine", Optional ByVal seconds As Integer = 3) As String
+    ''' <summary>Drops the files on the window, as a user would.</summary>
+    Sub Drop(ByVal form As avcpro32.Form1, ByVal ParamArray files As String())
+        Dim data As New DataObject(DataFormats.FileDrop, files)
+        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form, {New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)})
+    End Sub
+
+    ''' <summary>Makes a 3 s clip, black unless a filter draws on it, with a tone, in tmp/clips.</summary>
+    Function Clip(ByVal name As String, Optional ByVal draw As String = "") As String
         Dim path As String = Tmp & "/clips/" & name
         Directory.CreateDirectory(Tmp & "/clips")
-        Process.Start("ffmpeg", "-v error -y " & input & " -t " & seconds & " """ & path & """").WaitForExit()
+        Run("ffmpeg", "-v error -y -f lavfi -i color=black:size=320x240:rate=25" & draw & " -f lavfi -i sine -t 3 """ & path & """")
         Return path
+    End Function
+
+    ''' <summary>Runs a program to its end and gives what it printed.</summary>
+    Function Run(ByVal program As String, ByVal arguments As String) As String
+        Dim info As New ProcessStartInfo(program, arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using child As Process = Process.Start(info)
+            Dim output As String = child.StandardOutput.ReadToEnd()
+            child.WaitForExit()
+            Return output
+        End Using
     End Function
 End Module
