@@ -185,6 +185,10 @@ Partial Public Class Form1
             WMAToolStripMenuItem.Checked = True
             ToolStripDropDownButton1.Text = "wma"
         End If
+        If MAK = "FLV" Then
+            FLVToolStripMenuItem.Checked = True
+            ToolStripDropDownButton1.Text = "flv"
+        End If
         If MAK = "SWF" Then
             SWFToolStripMenuItem.Checked = True
             ToolStripDropDownButton1.Text = "swf"

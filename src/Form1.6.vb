@@ -122,7 +122,7 @@ Partial Public Class Form1
 
     Private Sub SWFToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SWFToolStripMenuItem.Click
         uncheckall()
-        SaveSetting("VELMEREL", "AVC", "OPTION", "SWF")
+        SaveSetting("VELMEREL", "AVC", "CT", "SWF")
         SWFToolStripMenuItem.Checked = True
         ToolStripDropDownButton1.Text = "swf"
     End Sub
