@@ -10,6 +10,8 @@ Module Host
     Public ReadOnly Tmp As String = Environ("tmp")
     Public ReadOnly Installed As String = Split(Tmp, ":")(0) & ":/VelmeRel/AVC Professional"
     Public ReadOnly Converted As String = Installed & "/Converted files"
+    ''' <summary>This checkout, four folders above tests/bin/Debug/net48.</summary>
+    Public ReadOnly Top As String = Path.GetFullPath(AppDomain.CurrentDomain.BaseDirectory & "/../../../..")
 
     ''' <summary>Clears the program's settings and the overlay images, as on a first start.</summary>
     Sub Reset()
@@ -22,6 +24,9 @@ Module Host
     Function Start() As avcpro32.Form1
         ' Disposing the old window, unlike closing it, never reaches Timer5, which ends the process.
         Global.avcpro32.My.MyProject.Forms.Form1 = Nothing
+        ' Mono's finalizers of windows left to the collector fail once the test domain unloads.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
         Dim form As avcpro32.Form1 = Global.avcpro32.My.MyProject.Forms.Form1
         form.Show()
         Pump(100)
@@ -90,6 +95,14 @@ Module Host
                            Press(dialog, "Open")
                        End Sub)
     End Sub
+
+    ''' <summary>Clears the log that the xdg-open stand-in keeps of what it opens, and gives its path.</summary>
+    Function Opened() As String
+        Dim log As String = Tmp & "/opened.txt"
+        File.Delete(log)
+        Environment.SetEnvironmentVariable("XDG_OPEN_LOG", log)
+        Return log
+    End Function
 
     ''' <summary>Drops the files on the window, as a user would.</summary>
     Sub Drop(ByVal form As avcpro32.Form1, ByVal ParamArray files As String())

@@ -1,13 +1,5 @@
 Public Class ShellTests
 
-    ''' <summary>Clears the log that the xdg-open stand-in keeps, and gives its path.</summary>
-    Shared Function Opened() As String
-        Dim log As String = Tmp & "/opened.txt"
-        File.Delete(log)
-        Environment.SetEnvironmentVariable("XDG_OPEN_LOG", log)
-        Return log
-    End Function
-
     <Fact>
     Public Sub OutputDirOpensTheConvertedFilesFolder()
         Dim log As String = Opened()
