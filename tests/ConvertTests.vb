@@ -104,12 +104,7 @@ Public Class ConvertTests
             image.Save(logo, Imaging.ImageFormat.Bmp)
         End Using
         Dim form = Start()
-        Answer("Add image over video", Sub(dialog)
-                                           Pick(logo)
-                                           Press(dialog, "Browse...")
-                                           Press(dialog, "Close")
-                                       End Sub)
-        form.option4.PerformClick()
+        ChooseOverlay(form, logo)
         Dim source As String = Clip("overlay.avi")
         Convert(form, source)
         Using image As Bitmap = Frame(Result(source))

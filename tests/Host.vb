@@ -79,6 +79,16 @@ Module Host
         Throw New ArgumentException("no button " & text & " in " & form.Text)
     End Sub
 
+    ''' <summary>Sets the image over video through Form3, as a user would: Browse..., then Close.</summary>
+    Sub ChooseOverlay(ByVal form As avcpro32.Form1, ByVal image As String)
+        Answer("Add image over video", Sub(dialog)
+                                           Pick(image)
+                                           Press(dialog, "Browse...")
+                                           Press(dialog, "Close")
+                                       End Sub)
+        form.option4.PerformClick()
+    End Sub
+
     ''' <summary>The text of a message box, which Mono draws and keeps in its msgbox_text.</summary>
     Function Message(ByVal box As Form) As String
         Return CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(box))

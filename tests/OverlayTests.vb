@@ -10,12 +10,7 @@ Public Class OverlayTests
         End Using
         Dim form = Start()
         form.option3b.PerformClick()
-        Answer("Add image over video", Sub(dialog)
-                                           Pick(logo)
-                                           Press(dialog, "Browse...")
-                                           Press(dialog, "Close")
-                                       End Sub)
-        form.option4.PerformClick()
+        ChooseOverlay(form, logo)
         Assert.Equal(logo, GetSetting("VELMEREL", "AVC", "IMAGELINK"))
         Assert.True(form.option4.Checked)
         Using image As New Bitmap(Tmp & "/image.png")
