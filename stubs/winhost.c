@@ -105,12 +105,11 @@ static const char *winpath(const char *path, char *buf)
         char keep = *end;
         *end = 0;
         if (real_access(buf, F_OK) != 0) {
-            char *dir = start == buf ? "." : buf;
-            char saved = start[-1];
-            if (start != buf) start[-1] = 0;
-            if (start - 1 == buf) dir = "/";
+            /* Its folder: "." for a first name that is relative, "/" for one under the root. */
+            const char *dir = start == buf ? "." : start - 1 == buf ? "/" : buf;
+            if (start - 1 > buf) start[-1] = 0;
             DIR *d = real_opendir(dir);
-            if (start != buf) start[-1] = saved;
+            if (start - 1 > buf) start[-1] = '/';
             struct dirent *e;
             while (d && (e = readdir(d)))
                 if (strlen(e->d_name) == (size_t)(end - start) && strcasecmp(e->d_name, start) == 0) {
@@ -151,8 +150,6 @@ PATH1(int, mkdir, (const char *path, mode_t mode), (path, mode))
 PATH1(int, rmdir, (const char *path), (path))
 PATH1(int, unlink, (const char *path), (path))
 PATH1(int, unlinkat, (int fd, const char *path, int flags), (fd, path, flags))
-PATH1(int, chmod, (const char *path, mode_t mode), (path, mode))
-PATH1(int, chdir, (const char *path), (path))
 PATH1(DIR *, opendir, (const char *path), (path))
 PATH1(char *, realpath, (const char *path, char *resolved), (path, resolved))
 PATH1(ssize_t, readlink, (const char *path, char *out, size_t size), (path, out, size))
