@@ -134,17 +134,34 @@ Public Class ConvertTests
         Assert.True(form.ToolStripButton1.Enabled)
     End Sub
 
+    ''' <summary>Whether a running process names the file in its command line.</summary>
+    Shared Function Running(ByVal name As String) As Boolean
+        For Each folder As String In Directory.GetDirectories("/proc")
+            Try
+                If File.ReadAllText(folder & "/cmdline").Contains(name) Then Return True
+            Catch ex As IOException
+            End Try
+        Next
+        Return False
+    End Function
+
     <Fact>
     Public Sub StopEndsTheConversionAndClearsTheTempFolder()
         Reset()
         Dim form = Start()
-        Drop(form, Clip("stopped.avi"))
+        ' 45 minutes of sound: the encoder is still at work, for many seconds, when Stop is pressed.
+        Dim source As String = Tmp & "/clips/stopped.wav"
+        Directory.CreateDirectory(Tmp & "/clips")
+        Run("ffmpeg", "-v error -y -f lavfi -i sine=sample_rate=4000 -t 2700 -c:a pcm_u8 """ & source & """")
+        Drop(form, source)
         form.ToolStripButton1.PerformClick()
         Assert.True(WaitFor(Function() Directory.Exists(Converted & "/temp") AndAlso Directory.GetFiles(Converted & "/temp").Length > 0))
+        Assert.True(Running(source))
         form.ToolStripButton22.PerformClick()
         Assert.Equal("Conversion stopped.", form.ToolStripStatusLabel1.Text)
-        Assert.Equal("  stopped.avi", form.ListView1.Items(0).Text)
+        Assert.Equal("  stopped.wav", form.ListView1.Items(0).Text)
         Assert.True(WaitFor(Function() Not Directory.Exists(Converted & "/temp"), 5))
+        Assert.True(WaitFor(Function() Not Running(source), 5))
         Pump(3000)
         Assert.Empty(Directory.GetFileSystemEntries(Converted, "stopped-*"))
     End Sub
