@@ -44,7 +44,8 @@ Partial Public Class Form1
     ''' = 5.
     ''' </summary>
     Public Function HiWord(ByVal dw As Long) As Integer
-        If (dw And &H80000000) Then
+        ' \ rounds toward zero, so a negative value whose low word is not zero needs one less.
+        If dw < 0 And (dw And &HFFFF) <> 0 Then
             HiWord = dw \ CLng(65536) - 1
         Else
             HiWord = dw \ CLng(65536)
@@ -118,7 +119,6 @@ Partial Public Class Form1
                         val = "1"
                     End If
                 Next
-                val = "1"
                 If val = "1" Then
                     Dim dupeitem As String
                     dupeitem = "0"

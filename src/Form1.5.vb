@@ -454,12 +454,14 @@ Partial Public Class Form1
         Dim x As Integer
         Dim y As Integer
         Dim delta As Long
-        For x = 0 To ListBox1.Items.Count - 1
-            For y = 0 To ListBox3.Items.Count - 1
+        For y = 0 To ListBox3.Items.Count - 1
+            For x = 0 To ListBox1.Items.Count - 1
                 ' ListBox1 entries carry a two-space prefix, so the queue name is padded the same
-                ' way before comparing. A name queued twice matches every copy.
-                If ListBox1.Items.Item(x) = ("  " & ListBox3.Items.Item(y)) Then
+                ' way before comparing. Of a name queued twice only the selected copies match, and
+                ' each row is taken once.
+                If ListBox1.Items.Item(x) = ("  " & ListBox3.Items.Item(y)) AndAlso ListView1.Items.Item(y).Selected Then
                     ListBox5.Items.Add(y)
+                    Exit For
                 End If
             Next
         Next
@@ -467,9 +469,8 @@ Partial Public Class Form1
         delta = -1
         Do
             delta = delta + 1
-            ' This uses the same shift correction as the remove button, which holds only if
-            ' ListBox5 ends up ascending. That happens when ListBox1 lists the names in queue
-            ' order.
+            ' This uses the same shift correction as the remove button, which holds because
+            ' ListBox5 is ascending: the rows are visited in queue order.
             ListView1.Items.RemoveAt((ListBox5.Items(0) - delta))
             ListBox2.Items.RemoveAt(ListBox5.Items(0) - delta)
             ListBox6.Items.RemoveAt(ListBox5.Items(0) - delta)

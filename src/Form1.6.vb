@@ -3,8 +3,8 @@ Partial Public Class Form1
 
 
     ''' <summary>
-    ''' Shows a multi-select file dialog and appends each picked file to the queue, skipping files
-    ''' already queued.
+    ''' Shows a multi-select file dialog and appends each picked file of a supported kind to the
+    ''' queue, skipping files already queued.
     ''' </summary>
     Private Sub addfiles()
         OpenFileDialog1.Multiselect = True
@@ -32,7 +32,6 @@ Partial Public Class Form1
                     fileext2 = "1"
                 End If
             Next
-            fileext2 = "1"
 
             If fileext2 = "1" Then
                 ' Duplicates are found by comparing short paths, so the same file picked twice is

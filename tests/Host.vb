@@ -96,15 +96,30 @@ Module Host
 
     ''' <summary>Answers the next file dialog by typing the files' paths and pressing Open.</summary>
     Sub Pick(ByVal ParamArray files As String())
-        Answer("Open", Sub(dialog)
-                           For Each control As Control In dialog.Controls
-                               If TypeOf control Is ComboBox AndAlso CType(control, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then
-                                   control.Text = If(files.Length = 1, files(0), """" & String.Join(""" """, files) & """")
-                               End If
-                           Next
-                           Press(dialog, "Open")
-                       End Sub)
+        Answer("Open", Sub(dialog) Open(dialog, files))
     End Sub
+
+    Sub Open(ByVal dialog As Form, ByVal files As String())
+        For Each control As Control In dialog.Controls
+            If TypeOf control Is ComboBox AndAlso CType(control, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then
+                control.Text = If(files.Length = 1, files(0), """" & String.Join(""" """, files) & """")
+            End If
+        Next
+        Press(dialog, "Open")
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next message box with OK and gives a function that returns its text once it
+    ''' was shown, Nothing before.
+    ''' </summary>
+    Function Shown() As Func(Of String)
+        Dim text As String = Nothing
+        Answer("", Sub(box)
+                       text = Message(box)
+                       Press(box, "OK")
+                   End Sub)
+        Return Function() text
+    End Function
 
     ''' <summary>Clears the log that the xdg-open stand-in keeps of what it opens, and gives its path.</summary>
     Function Opened() As String

@@ -17,14 +17,35 @@ Public Class QueueTests
         Assert.Equal({one, two}, form.ListBox6.Items.Cast(Of String))
         Assert.True(form.ToolStripButton1.Enabled)
         Assert.True(form.SelectAllToolStripMenuItem.Enabled)
+
+        ' A file of a kind that is not converted is refused with a message.
+        Dim message As Func(Of String) = Nothing
+        Answer("Open", Sub(dialog)
+                           message = Shown()
+                           Open(dialog, {Notes()})
+                       End Sub)
+        form.AddFilesToolStripMenuItem.PerformClick()
+        Assert.Equal("Unsupported file:" & vbCrLf & vbCrLf & "notes.txt", message())
+        Assert.Equal(2, form.ListView1.Items.Count)
     End Sub
+
+    Shared Function Notes() As String
+        Directory.CreateDirectory(Tmp & "/clips")
+        File.WriteAllText(Tmp & "/clips/notes.txt", "notes")
+        Return Tmp & "/clips/notes.txt"
+    End Function
 
     <Fact>
     Public Sub ADroppedFileIsQueuedOnceAndFoldersAreSkipped()
         Dim form = Start()
         Dim source As String = Clip("dropped.avi")
         Drop(form, source)
+        Dim message As Func(Of String) = Shown()
         Drop(form, source, Tmp & "/clips")
+        Assert.StartsWith("Unsupported file:", message())
+        message = Shown()
+        Drop(form, Notes())
+        Assert.Equal("Unsupported file:" & vbCrLf & vbCrLf & "notes.txt", message())
         Assert.Equal(1, form.ListView1.Items.Count)
         Assert.Equal("  dropped.avi", form.ListView1.Items(0).Text)
         Assert.Equal(source, form.ListBox2.Items(0))
@@ -49,9 +70,19 @@ Public Class QueueTests
     End Sub
 
     <Fact>
-    Public Sub SelectAllThenDeleteEmptiesTheQueue()
+    Public Sub EditDeleteRemovesTheSelectedRowOfANameQueuedTwiceAndSelectAllEmptiesTheQueue()
         Dim form = Start()
-        Drop(form, Clip("a0.avi"), Clip("a1.avi"))
+        Dim files As String() = {Clip("a0.avi"), Clip("a1.avi"), Tmp & "/clips/copy/a0.avi"}
+        Directory.CreateDirectory(Tmp & "/clips/copy")
+        File.Copy(files(0), files(2), True)
+        Drop(form, files)
+        form.ListView1.Items(2).Selected = True
+        MouseUp(form)
+        form.DeleteToolStripMenuItem.PerformClick()
+        Assert.Equal({files(0), files(1)}, form.ListBox6.Items.Cast(Of String))
+        Assert.Equal({"  a0.avi", "  a1.avi"}, form.ListView1.Items.Cast(Of ListViewItem).Select(Function(row) row.Text))
+
+        Drop(form, files(2))
         form.SelectAllToolStripMenuItem.PerformClick()
         form.DeleteToolStripMenuItem.PerformClick()
         Assert.Equal(0, form.ListView1.Items.Count)
