@@ -283,19 +283,22 @@ Partial Public Class Form1
                 If File.Exists(fn & "\temp\" & file1) Then
                     Label2.Text = FileLen(fn & "\temp\" & file1)
                     ' A single output file is renamed as "<source base>-<output base>.<chosen
-                    ' format>" on the temp folder's drive. For example, with tmp on D:, file2
-                    ' "clip.mov", file1 "a.mp4" and format "mp4", the result is "D:\VelmeRel\AVC
-                    ' Professional\Converted files\clip-a.mp4".
+                    ' format>" on the temp folder's drive, replacing an earlier result of that name.
+                    ' For example, with tmp on D:, file2 "clip.mov", file1 "a.mp4" and format "mp4",
+                    ' the result is "D:\VelmeRel\AVC Professional\Converted files\clip-a.mp4".
+                    File.Delete(Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\" & Path.GetFileNameWithoutExtension(file2) & "-" & Path.GetFileNameWithoutExtension(file1) & "." & ToolStripDropDownButton1.Text.ToLower)
                     File.Move(fn & "\temp\" & file1, Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\" & Path.GetFileNameWithoutExtension(file2) & "-" & Path.GetFileNameWithoutExtension(file1) & "." & ToolStripDropDownButton1.Text.ToLower)
                 Else
                     ' If no single output file exists, a folder with the same "<source>-<output>"
-                    ' name is created, and every file left in the temp folder is moved into it.
-                    ' Label2 then holds "-1" instead of a byte count.
+                    ' name is created, and every file left in the temp folder is moved into it,
+                    ' replacing a file of the same name. Label2 then holds "-1" instead of a byte
+                    ' count.
                     MkDir(Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted Files\" & Path.GetFileNameWithoutExtension(file2) & "-" & Path.GetFileNameWithoutExtension(file1))
                     Dim di As New IO.DirectoryInfo(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\temp")
                     Dim aryFi As IO.FileInfo() = di.GetFiles()
                     Dim fi As IO.FileInfo
                     For Each fi In aryFi
+                        File.Delete(Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted Files\" & Path.GetFileNameWithoutExtension(file2) & "-" & Path.GetFileNameWithoutExtension(file1) & "\" & fi.Name)
                         File.Move(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\temp\" & fi.Name, Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted Files\" & Path.GetFileNameWithoutExtension(file2) & "-" & Path.GetFileNameWithoutExtension(file1) & "\" & fi.Name)
                     Next fi
                     Label2.Text = "-1"

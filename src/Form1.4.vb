@@ -31,14 +31,15 @@ Partial Public Class Form1
         Dim field As String
         Dim reszpre1 As String
         Dim reszpre2 As String
-        ' Errors are skipped from here on. MkDir on a folder that already exists does not stop the
-        ' run, and an empty ListBox2 makes the Items(0) reads fail silently, leaving file1 and
-        ' file2 unchanged.
+        ' MkDir on a folder that already exists does not stop the run: its error is skipped.
         On Error Resume Next
         MkDir(fn)
         MkDir(fn & "temp")
         Dim di As New DirectoryInfo(fn & "temp")
         di.Attributes = FileAttributes.Hidden
+        ' Any later error, such as an empty ListBox2 or a duration box whose text is no number,
+        ' stops the conversion as an encoder failure does, before run.bat and the reader start.
+        On Error GoTo failed
         ToolStripDropDownButton1.Enabled = False
         ToolStripDropDownButton2.Enabled = False
 
@@ -162,6 +163,9 @@ Partial Public Class Form1
             If option2b.Checked = True Then
                 field = ToolStripTextBox1.Text
                 field = System.Text.RegularExpressions.Regex.Replace(field, "[^0-9.:]", "")
+                ' Text with none of these leaves no length: an error, as text that is no number
+                ' is in boxes 2 and 3.
+                If field = "" Then Err.Raise(13)
             End If
             If option2c.Checked = True Then
                 field = (ToolStripTextBox2.Text * 60)
@@ -496,6 +500,9 @@ Partial Public Class Form1
         ' Stopping before starting restarts the timer's interval from now.
         Timer2.Stop()
         Timer2.Start()
-
+        Exit Sub
+failed:
+        ToolStripButton22.PerformClick()
+        MsgBox("There was a problem with the conversion." & vbCrLf & "Cannot convert your file to " & ToolStripDropDownButton1.Text & "." & vbCrLf & vbCrLf & ListBox6.Items.Item(0), MsgBoxStyle.Exclamation)
     End Sub
 End Class

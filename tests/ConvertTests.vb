@@ -78,6 +78,38 @@ Public Class ConvertTests
         Dim source As String = Clip("short.avi")
         Convert(form, source)
         Assert.InRange(Seconds(Result(source)), 0.9, 1.2)
+
+        ' Text typed in a box, and not a number, stops the conversion before the encoder starts.
+        Drop(form, Clip("typed.avi"))
+        For Each box As ToolStripTextBox In {form.ToolStripTextBox1, form.ToolStripTextBox2}
+            OptionTests.Commit(box, "2")
+            box.Text = "two"
+            Dim started As Boolean? = Nothing
+            Answer("", Sub(message)
+                           started = File.Exists(Tmp & "/avcpro32/run.bat")
+                           Press(message, "OK")
+                       End Sub)
+            form.ToolStripButton1.PerformClick()
+            Assert.True(WaitFor(Function() started.HasValue))
+            Assert.False(started.Value)
+            Assert.Equal("Conversion stopped.", form.ToolStripStatusLabel1.Text)
+            Assert.True(form.ToolStripButton1.Enabled)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub AnEarlierResultOfTheSameNameIsReplaced()
+        Reset()
+        Dim form = Start()
+        Dim source As String = Clip("again.avi")
+        ' An earlier result under each name that a conversion started in the next minute takes.
+        For second As Integer = 0 To 59
+            Dim moment As Date = Now.AddSeconds(second)
+            File.WriteAllText(Converted & "/again-" & moment.Day & moment.Month & Mid(moment.Year, 3, 2) & moment.Hour & moment.Minute & moment.Second & ".mp3", "earlier")
+        Next
+        Convert(form, source)
+        Dim result As String = Directory.GetFiles(Converted, "again-*").Single(Function(name) New FileInfo(name).Length > 7)
+        Assert.InRange(Seconds(result), 2.9, 3.2)
     End Sub
 
     <Fact>
@@ -120,15 +152,11 @@ Public Class ConvertTests
         Dim source As String = Tmp & "/clips/nomedia.avi"
         Directory.CreateDirectory(Tmp & "/clips")
         File.WriteAllText(source, "no media")
-        Dim shown As String = Nothing
-        Answer("", Sub(box)
-                       shown = Message(box)
-                       Press(box, "OK")
-                   End Sub)
+        Dim message As Func(Of String) = Shown()
         Drop(form, source)
         form.ToolStripButton1.PerformClick()
-        Assert.True(WaitFor(Function() shown IsNot Nothing))
-        Assert.Contains("There was a problem with the conversion", shown)
+        Assert.True(WaitFor(Function() message() IsNot Nothing))
+        Assert.Contains("There was a problem with the conversion", message())
         Assert.Equal("Conversion stopped.", form.ToolStripStatusLabel1.Text)
         Assert.Equal("  nomedia.avi", form.ListView1.Items(0).Text)
         Assert.True(form.ToolStripButton1.Enabled)
