@@ -41,7 +41,7 @@ Partial Class Form1
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents AboutEquinoxVideoDownloaderToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutAVCProToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MP3ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents WAVToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents WMAToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

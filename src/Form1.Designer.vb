@@ -18,7 +18,7 @@ Partial Class Form1
         Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripSeparator
         Me.SelectAllToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.HelpToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.AboutEquinoxVideoDownloaderToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.AboutAVCProToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator
         Me.UninstallAVCProToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ListBox2 = New System.Windows.Forms.ListBox
@@ -177,17 +177,17 @@ Partial Class Form1
         '
         'HelpToolStripMenuItem
         '
-        Me.HelpToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AboutEquinoxVideoDownloaderToolStripMenuItem, Me.ToolStripSeparator1, Me.UninstallAVCProToolStripMenuItem})
+        Me.HelpToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AboutAVCProToolStripMenuItem, Me.ToolStripSeparator1, Me.UninstallAVCProToolStripMenuItem})
         Me.HelpToolStripMenuItem.Name = "HelpToolStripMenuItem"
         Me.HelpToolStripMenuItem.Size = New System.Drawing.Size(44, 20)
         Me.HelpToolStripMenuItem.Text = "&Help"
         '
-        'AboutEquinoxVideoDownloaderToolStripMenuItem
+        'AboutAVCProToolStripMenuItem
         '
-        Me.AboutEquinoxVideoDownloaderToolStripMenuItem.Image = CType(resources.GetObject("AboutEquinoxVideoDownloaderToolStripMenuItem.Image"), System.Drawing.Image)
-        Me.AboutEquinoxVideoDownloaderToolStripMenuItem.Name = "AboutEquinoxVideoDownloaderToolStripMenuItem"
-        Me.AboutEquinoxVideoDownloaderToolStripMenuItem.Size = New System.Drawing.Size(167, 22)
-        Me.AboutEquinoxVideoDownloaderToolStripMenuItem.Text = "&About..."
+        Me.AboutAVCProToolStripMenuItem.Image = CType(resources.GetObject("AboutAVCProToolStripMenuItem.Image"), System.Drawing.Image)
+        Me.AboutAVCProToolStripMenuItem.Name = "AboutAVCProToolStripMenuItem"
+        Me.AboutAVCProToolStripMenuItem.Size = New System.Drawing.Size(167, 22)
+        Me.AboutAVCProToolStripMenuItem.Text = "&About..."
         '
         'ToolStripSeparator1
         '

@@ -102,7 +102,7 @@ Partial Public Class Form1
     ''' already in ListBox2 are skipped.
     ''' </summary>
     Private Sub Form1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
-        panelvisiblefalse()
+        unhighlightlist()
         Panel5.Visible = False
         Label3.Visible = False
         Dim arr() As String
@@ -160,11 +160,11 @@ Partial Public Class Form1
             ListView1.Width = Me.Width - 9
         End If
     End Sub
-    Private Sub panelvisibletrue()
+    Private Sub highlightlist()
         ListView1.BackColor = System.Drawing.Color.GhostWhite
     End Sub
 
-    Private Sub panelvisiblefalse()
+    Private Sub unhighlightlist()
         ListView1.BackColor = System.Drawing.Color.White
     End Sub
 
@@ -173,14 +173,14 @@ Partial Public Class Form1
     ''' raised.
     ''' </summary>
     Private Sub Form1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragEnter
-        panelvisibletrue()
+        highlightlist()
 
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
             e.Effect = DragDropEffects.Copy
         End If
     End Sub
     Private Sub Form1_DragLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DragLeave
-        panelvisiblefalse()
+        unhighlightlist()
     End Sub
 
     ''' <summary>

@@ -9,7 +9,7 @@ Partial Public Class Form1
     ''' keeps image.png locked while the bitmap is in use. If image.png is missing, the errors are
     ''' skipped and nothing is saved.
     ''' </summary>
-    Private Sub image1(ByVal id)
+    Private Sub transformimage(ByVal id)
         On Error Resume Next
         Dim bmp As Bitmap = Bitmap.FromFile(PictureBox1.ImageLocation)
         PictureBox2.Image = bmp
@@ -104,8 +104,8 @@ Partial Public Class Form1
             SaveSetting("VELMEREL", "AVC", "OPTION2", "1")
             option2a.Checked = True
         End If
-        ' OPTION3 values 2 to 5 select option3b to option3e and rebuild the preview with image1
-        ' ids 1 to 4. A missing value defaults to 1, which means no transform.
+        ' OPTION3 values 2 to 5 select option3b to option3e and rebuild the preview with
+        ' transformimage ids 1 to 4. A missing value defaults to 1, which means no transform.
         If opt3 = "" Then
             SaveSetting("VELMEREL", "AVC", "OPTION3", "1")
             option3a.Checked = True
@@ -118,25 +118,25 @@ Partial Public Class Form1
             SaveSetting("VELMEREL", "AVC", "OPTION3", "2")
             option3b.Checked = True
             option3.Checked = True
-            Call image1(1)
+            Call transformimage(1)
         End If
         If opt3 = "3" Then
             SaveSetting("VELMEREL", "AVC", "OPTION3", "3")
             option3c.Checked = True
             option3.Checked = True
-            Call image1(2)
+            Call transformimage(2)
         End If
         If opt3 = "4" Then
             SaveSetting("VELMEREL", "AVC", "OPTION3", "4")
             option3d.Checked = True
             option3.Checked = True
-            Call image1(3)
+            Call transformimage(3)
         End If
         If opt3 = "5" Then
             SaveSetting("VELMEREL", "AVC", "OPTION3", "5")
             option3e.Checked = True
             option3.Checked = True
-            Call image1(4)
+            Call transformimage(4)
         End If
         ' CT defaults to MP3. An unknown CT value checks no menu item and leaves the button text
         ' unchanged.

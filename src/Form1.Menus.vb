@@ -19,7 +19,7 @@ Partial Public Class Form1
         If iresult = 2 Then
             Exit Sub
         End If
-        panelvisiblefalse()
+        unhighlightlist()
         Panel5.Visible = False
         Label3.Visible = False
 
@@ -84,7 +84,7 @@ Partial Public Class Form1
     ''' Each format handler clears every format check first, so only one format is checked at a
     ''' time.
     ''' </summary>
-    Private Sub GIFAniToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GIFToolStripMenuItem.Click
+    Private Sub GIFToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GIFToolStripMenuItem.Click
         uncheckall()
         SaveSetting("VELMEREL", "AVC", "CT", "GIF")
         GIFToolStripMenuItem.Checked = True
@@ -108,7 +108,7 @@ Partial Public Class Form1
         Me.Close()
     End Sub
 
-    Private Sub AboutEquinoxVideoDownloaderToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutEquinoxVideoDownloaderToolStripMenuItem.Click
+    Private Sub AboutAVCProToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutAVCProToolStripMenuItem.Click
         AboutBox1.ShowDialog()
     End Sub
 
@@ -159,7 +159,7 @@ Partial Public Class Form1
     ''' text boxes below.
     ''' </summary>
     Private Sub option2a_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles option2a.Click
-        uncheckall2()
+        uncheckdurations()
         SaveSetting("VELMEREL", "AVC", "OPTION2", "1")
         option2a.Checked = True
         option2.Checked = False
@@ -208,7 +208,7 @@ Partial Public Class Form1
                 ' The choice is saved only after its value has been stored, so OPTION2 never
                 ' points at an entry whose value was rejected.
                 SaveSetting("VELMEREL", "AVC", "OPTION2", "2")
-                uncheckall2()
+                uncheckdurations()
                 option2b.Checked = True
                 ' The parent item is checked to show that a size other than the first entry is
                 ' active.
@@ -227,7 +227,7 @@ Partial Public Class Form1
                 option2.HideDropDown()
 
                 SaveSetting("VELMEREL", "AVC", "OPTION2", "3")
-                uncheckall2()
+                uncheckdurations()
                 option2c.Checked = True
                 option2.Checked = True
             End If
@@ -244,7 +244,7 @@ Partial Public Class Form1
                 option2.HideDropDown()
 
                 SaveSetting("VELMEREL", "AVC", "OPTION2", "4")
-                uncheckall2()
+                uncheckdurations()
                 option2d.Checked = True
                 option2.Checked = True
             End If
@@ -253,10 +253,11 @@ Partial Public Class Form1
 
 
     ''' <summary>
-    ''' OPTION3 stores the flip choice as the image1 argument plus one: image1(1) is saved as "2".
+    ''' OPTION3 stores the flip choice as the transformimage argument plus one: transformimage(1) is
+    ''' saved as "2".
     ''' </summary>
-    Private Sub HorizontallyToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles option3b.Click
-        image1(1)
+    Private Sub option3b_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles option3b.Click
+        transformimage(1)
         option3a.Checked = False
         option3b.Checked = True
         option3c.Checked = False
@@ -266,8 +267,8 @@ Partial Public Class Form1
         SaveSetting("VELMEREL", "AVC", "OPTION3", "2")
     End Sub
 
-    Private Sub VerticallyToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles option3c.Click
-        image1(2)
+    Private Sub option3c_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles option3c.Click
+        transformimage(2)
         option3a.Checked = False
         option3b.Checked = False
         option3c.Checked = True
@@ -277,12 +278,12 @@ Partial Public Class Form1
         SaveSetting("VELMEREL", "AVC", "OPTION3", "3")
     End Sub
 
-    Private Sub FlipToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles option3.Click
+    Private Sub option3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles option3.Click
 
     End Sub
 
-    Private Sub NoFlipToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles option3a.Click
-        image1(0)
+    Private Sub option3a_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles option3a.Click
+        transformimage(0)
         option3a.Checked = True
         option3b.Checked = False
         option3c.Checked = False
@@ -311,7 +312,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub option3d_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles option3d.Click
-        image1(3)
+        transformimage(3)
         option3a.Checked = False
         option3b.Checked = False
         option3c.Checked = False
@@ -322,7 +323,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub option3e_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles option3e.Click
-        image1(4)
+        transformimage(4)
         option3a.Checked = False
         option3b.Checked = False
         option3c.Checked = False
@@ -335,7 +336,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' The overlay dialog is modal, so this window waits until it closes.
     ''' </summary>
-    Private Sub AddOverlayImageToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles option4.Click
+    Private Sub option4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles option4.Click
         Form3.ShowDialog()
     End Sub
 
@@ -349,19 +350,19 @@ Partial Public Class Form1
     Private Sub Timer6_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer6.Tick
         Timer6.Stop()
         If option3b.Checked = True Then
-            image1(1)
+            transformimage(1)
         End If
 
         If option3c.Checked = True Then
-            image1(2)
+            transformimage(2)
         End If
 
         If option3d.Checked = True Then
-            image1(3)
+            transformimage(3)
         End If
 
         If option3e.Checked = True Then
-            image1(4)
+            transformimage(4)
         End If
     End Sub
     Private Sub MP4WindowsPhoneToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MP4WindowsPhoneToolStripMenuItem.Click

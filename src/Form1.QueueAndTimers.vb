@@ -113,8 +113,8 @@ Partial Public Class Form1
         Timer3.Stop()
 
         On Error Resume Next
-        TerminateProcess2("c.exe")
-        TerminateProcess2("read.exe")
+        TerminateProcess("c.exe")
+        TerminateProcess("read.exe")
         If System.IO.File.Exists(Environ("tmp") + "\avcpro32\progress.txt") Then
             FileSystem.Kill(Environ("tmp") + "\avcpro32\progress.txt")
         End If
@@ -132,7 +132,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub TerminateProcess2(ByVal app_exe As String)
+    Private Sub TerminateProcess(ByVal app_exe As String)
 
         On Error Resume Next
 
@@ -145,7 +145,7 @@ Partial Public Class Form1
         Next
     End Sub
 
-    Private Sub ToolStripButton2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton22.Click
+    Private Sub ToolStripButton22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton22.Click
 
         Dim fili As Integer
         For fili = 0 To ListView1.Items.Count - 1
@@ -204,8 +204,8 @@ Partial Public Class Form1
 
         On Error Resume Next
 
-        TerminateProcess2("c.exe")
-        TerminateProcess2("read.exe")
+        TerminateProcess("c.exe")
+        TerminateProcess("read.exe")
         If System.IO.File.Exists(Environ("tmp") + "\avcpro32\progress.txt") Then
             FileSystem.Kill(Environ("tmp") + "\avcpro32\progress.txt")
         End If
@@ -236,8 +236,8 @@ Partial Public Class Form1
 
         Timer5.Stop()
 
-        TerminateProcess2("c.exe")
-        TerminateProcess2("read.exe")
+        TerminateProcess("c.exe")
+        TerminateProcess("read.exe")
 
         If System.IO.File.Exists(Environ("tmp") + "\avcpro32\trial-edition.png") Then
             FileSystem.Kill(Environ("tmp") + "\avcpro32\trial-edition.png")
@@ -316,7 +316,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub uncheckall2()
+    Private Sub uncheckdurations()
         option2a.Checked = False
         option2b.Checked = False
         option2c.Checked = False

@@ -8,7 +8,7 @@ Public Class HelpTests
                             shown = about.Text
                             Press(about, "OK")
                         End Sub)
-        form.AboutEquinoxVideoDownloaderToolStripMenuItem.PerformClick()
+        form.AboutAVCProToolStripMenuItem.PerformClick()
         Assert.Equal("About AVC Professional", shown)
     End Sub
 End Class
