@@ -106,20 +106,20 @@ Partial Public Class Form1
         Panel5.Visible = False
         Label3.Visible = False
         Dim arr() As String
-        Dim val As String
-        val = "0"
+        Dim supported As String
+        supported = "0"
         ' Check to see if the data can be converted to a file
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
             ' FileDrop data is an array of full paths.
             arr = e.Data.GetData(DataFormats.FileDrop)
             For i As Integer = 0 To arr.Length - 1
-                val = "0"
+                supported = "0"
                 For ex As Integer = 0 To ListBox4.Items.Count - 1
                     If ListBox4.Items(ex) = Path.GetExtension(arr(i)).ToLower.Replace(".", "") Then
-                        val = "1"
+                        supported = "1"
                     End If
                 Next
-                If val = "1" Then
+                If supported = "1" Then
                     Dim dupeitem As String
                     dupeitem = "0"
                     For ex As Integer = 0 To ListBox2.Items.Count - 1
@@ -142,7 +142,7 @@ Partial Public Class Form1
                         End If
                     End If
                 End If
-                If val = "0" Then
+                If supported = "0" Then
                     MsgBox("Unsupported file:" & vbNewLine & vbNewLine & Dir(arr(i)), MsgBoxStyle.Critical)
                 End If
 

@@ -42,7 +42,7 @@ Partial Public Class Form1
         PictureBox1.ImageLocation = (Environ("tmp") & "\image.png")
         tn = GetSetting("T", "N", "K")
         tn2 = GetSetting("T", "N", "D").ToString
-        Dim MAK As String
+        Dim ct As String
         Dim IML As String
         Dim option2v1 As String
         Dim option2v2 As String
@@ -80,7 +80,7 @@ Partial Public Class Form1
         If IML <> "" Then
             option4.Checked = True
         End If
-        MAK = GetSetting("VELMEREL", "AVC", "CT")
+        ct = GetSetting("VELMEREL", "AVC", "CT")
         option2v1 = GetSetting("VELMEREL", "AVC", "OPTION2V1")
         option2v2 = GetSetting("VELMEREL", "AVC", "OPTION2V2")
         option2v3 = GetSetting("VELMEREL", "AVC", "OPTION2V3")
@@ -140,7 +140,7 @@ Partial Public Class Form1
         End If
         ' CT defaults to MP3. An unknown CT value checks no menu item and leaves the button text
         ' unchanged.
-        If MAK = "" Then
+        If ct = "" Then
             SaveSetting("VELMEREL", "AVC", "CT", "MP3")
             MP3ToolStripMenuItem.Checked = True
             ToolStripDropDownButton1.Text = "mp3"
@@ -161,69 +161,69 @@ Partial Public Class Form1
             option2d.Checked = True
             option2.Checked = True
         End If
-        If MAK = "MP3" Then
+        If ct = "MP3" Then
             MP3ToolStripMenuItem.Checked = True
             ToolStripDropDownButton1.Text = "mp3"
         End If
-        If MAK = "AVI" Then
+        If ct = "AVI" Then
             AVIToolStripMenuItem.Checked = True
             ToolStripDropDownButton1.Text = "avi"
         End If
-        If MAK = "WMV" Then
+        If ct = "WMV" Then
             WMVToolStripMenuItem.Checked = True
             ToolStripDropDownButton1.Text = "wmv"
         End If
-        If MAK = "GIF" Then
+        If ct = "GIF" Then
             GIFToolStripMenuItem.Checked = True
             ToolStripDropDownButton1.Text = "gif"
         End If
-        If MAK = "WAV" Then
+        If ct = "WAV" Then
             WAVToolStripMenuItem.Checked = True
             ToolStripDropDownButton1.Text = "wav"
         End If
-        If MAK = "WMA" Then
+        If ct = "WMA" Then
             WMAToolStripMenuItem.Checked = True
             ToolStripDropDownButton1.Text = "wma"
         End If
-        If MAK = "FLV" Then
+        If ct = "FLV" Then
             FLVToolStripMenuItem.Checked = True
             ToolStripDropDownButton1.Text = "flv"
         End If
-        If MAK = "SWF" Then
+        If ct = "SWF" Then
             SWFToolStripMenuItem.Checked = True
             ToolStripDropDownButton1.Text = "swf"
         End If
-        If MAK = "MOV" Then
+        If ct = "MOV" Then
             MOVToolStripMenuItem.Checked = True
             ToolStripDropDownButton1.Text = "mov"
         End If
-        If MAK = "3GP" Then
+        If ct = "3GP" Then
             GPToolStripMenuItem.Checked = True
             ToolStripDropDownButton1.Text = "3gp"
         End If
-        If MAK = "MPG" Then
+        If ct = "MPG" Then
             MPGToolStripMenuItem.Checked = True
             ToolStripDropDownButton1.Text = "mpg"
         End If
-        If MAK = "MP4" Then
+        If ct = "MP4" Then
             MP4ToolStripMenuItem.Checked = True
             ToolStripDropDownButton1.Text = "mp4"
         End If
-        If MAK = "JPG" Then
+        If ct = "JPG" Then
             JPGToolStripMenuItem.Checked = True
             ToolStripDropDownButton1.Text = "jpg"
         End If
         ' MP42, MP43 and MP44 all show "mp4". Only the stored CT value tells the profiles apart,
         ' and Timer2 uses the button text as the file extension, so all three produce ".mp4".
-        If MAK = "MP42" Then
+        If ct = "MP42" Then
             MP4WindowsPhoneToolStripMenuItem.Checked = True
             ToolStripDropDownButton1.Text = "mp4"
         End If
-        If MAK = "MP43" Then
+        If ct = "MP43" Then
             MP4iPhoneToolStripMenuItem.Checked = True
             ToolStripDropDownButton1.Text = "mp4"
         End If
-        If MAK = "MP44" Then
+        If ct = "MP44" Then
             MP4SonyPSPToolStripMenuItem.Checked = True
             ToolStripDropDownButton1.Text = "mp4"
         End If
@@ -253,25 +253,25 @@ Partial Public Class Form1
     End Sub
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
         On Error Resume Next
-        Dim enhesap As String
-        enhesap = ""
+        Dim progress As String
+        progress = ""
         ' Once canceling is 1, progress is no longer read or applied.
         If canceling = 1 Then Exit Sub
         If File.Exists(Environ("tmp") & "\avcpro32\duration.txt") = True Then
             Dim reader As StreamReader
             reader = New StreamReader(Environ("tmp") & "\avcpro32\duration.txt")
-            enhesap = ""
+            progress = ""
             Do While reader.Peek <> -1
-                enhesap &= reader.ReadLine & vbCrLf
+                progress &= reader.ReadLine & vbCrLf
             Loop
             reader.Close()
-            If IsNumeric(enhesap) = False Then Exit Sub
+            If IsNumeric(progress) = False Then Exit Sub
             ' Readings above 100 are ignored, leaving the last shown progress in place.
-            If enhesap > 100 Then Exit Sub
+            If progress > 100 Then Exit Sub
             ' Failure is signalled by "-1" anywhere in the text. It passes the IsNumeric and >100
             ' checks above, so it must be tested here. The error text comes from the first
             ' ListBox6 entry.
-            If enhesap.ToString.IndexOf("-1") > -1 Then
+            If progress.ToString.IndexOf("-1") > -1 Then
                 ToolStripButton22.PerformClick()
                 MsgBox("There was a problem with the conversion." & vbCrLf & "Cannot convert your file to " & ToolStripDropDownButton1.Text & "." & vbCrLf & vbCrLf & ListBox6.Items.Item(0), MsgBoxStyle.Exclamation)
                 Exit Sub
@@ -280,26 +280,27 @@ Partial Public Class Form1
             ' is therefore handled one tick after 100 appeared, so the output is moved only after
             ' 100% has been displayed.
             If FormatNumber(Label1.Text, 0) = 100 Then
-                If File.Exists(fn & "\temp\" & file1) Then
-                    Label2.Text = FileLen(fn & "\temp\" & file1)
+                If File.Exists(outputfolder & "\temp\" & outputfile) Then
+                    Label2.Text = FileLen(outputfolder & "\temp\" & outputfile)
                     ' A single output file is renamed as "<source base>-<output base>.<chosen
                     ' format>" on the temp folder's drive, replacing an earlier result of that name.
-                    ' For example, with tmp on D:, file2 "clip.mov", file1 "a.mp4" and format "mp4",
-                    ' the result is "D:\VelmeRel\AVC Professional\Converted files\clip-a.mp4".
-                    File.Delete(Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\" & Path.GetFileNameWithoutExtension(file2) & "-" & Path.GetFileNameWithoutExtension(file1) & "." & ToolStripDropDownButton1.Text.ToLower)
-                    File.Move(fn & "\temp\" & file1, Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\" & Path.GetFileNameWithoutExtension(file2) & "-" & Path.GetFileNameWithoutExtension(file1) & "." & ToolStripDropDownButton1.Text.ToLower)
+                    ' For example, with tmp on D:, sourcefile "clip.mov", outputfile "a.mp4" and
+                    ' format "mp4", the result is
+                    ' "D:\VelmeRel\AVC Professional\Converted files\clip-a.mp4".
+                    File.Delete(Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\" & Path.GetFileNameWithoutExtension(sourcefile) & "-" & Path.GetFileNameWithoutExtension(outputfile) & "." & ToolStripDropDownButton1.Text.ToLower)
+                    File.Move(outputfolder & "\temp\" & outputfile, Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\" & Path.GetFileNameWithoutExtension(sourcefile) & "-" & Path.GetFileNameWithoutExtension(outputfile) & "." & ToolStripDropDownButton1.Text.ToLower)
                 Else
                     ' If no single output file exists, a folder with the same "<source>-<output>"
                     ' name is created, and every file left in the temp folder is moved into it,
                     ' replacing a file of the same name. Label2 then holds "-1" instead of a byte
                     ' count.
-                    MkDir(Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted Files\" & Path.GetFileNameWithoutExtension(file2) & "-" & Path.GetFileNameWithoutExtension(file1))
+                    MkDir(Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted Files\" & Path.GetFileNameWithoutExtension(sourcefile) & "-" & Path.GetFileNameWithoutExtension(outputfile))
                     Dim di As New IO.DirectoryInfo(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\temp")
                     Dim aryFi As IO.FileInfo() = di.GetFiles()
                     Dim fi As IO.FileInfo
                     For Each fi In aryFi
-                        File.Delete(Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted Files\" & Path.GetFileNameWithoutExtension(file2) & "-" & Path.GetFileNameWithoutExtension(file1) & "\" & fi.Name)
-                        File.Move(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\temp\" & fi.Name, Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted Files\" & Path.GetFileNameWithoutExtension(file2) & "-" & Path.GetFileNameWithoutExtension(file1) & "\" & fi.Name)
+                        File.Delete(Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted Files\" & Path.GetFileNameWithoutExtension(sourcefile) & "-" & Path.GetFileNameWithoutExtension(outputfile) & "\" & fi.Name)
+                        File.Move(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\temp\" & fi.Name, Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted Files\" & Path.GetFileNameWithoutExtension(sourcefile) & "-" & Path.GetFileNameWithoutExtension(outputfile) & "\" & fi.Name)
                     Next fi
                     Label2.Text = "-1"
                 End If
@@ -319,18 +320,18 @@ Partial Public Class Form1
                 Exit Sub
             Else
                 On Error Resume Next
-                Label1.Text = enhesap
+                Label1.Text = progress
                 ' The progress bar throws if the value is outside Minimum..Maximum. The local
                 ' Resume Next skips that update instead of failing the tick.
                 ToolStripProgressBar1.Value = Label1.Text
                 On Error GoTo 0
             End If
-            Dim szyz As String = "(" & FormatNumber(Label1.Text, 0) & "%)"
+            Dim percenttext As String = "(" & FormatNumber(Label1.Text, 0) & "%)"
             ' When the first ListBox2 entry ends in .gif, the row shows no percentage.
             If Path.GetExtension(ListBox2.Items(0)).ToString.ToLower = ".gif" Then
-                szyz = ""
+                percenttext = ""
             End If
-            ListView1.Items(0).Text = "  >>> " & ListBox3.Items(0).ToString & " -- Converting to " & ToolStripDropDownButton1.Text & "... " & szyz
+            ListView1.Items(0).Text = "  >>> " & ListBox3.Items(0).ToString & " -- Converting to " & ToolStripDropDownButton1.Text & "... " & percenttext
         End If
     End Sub
     Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -356,18 +357,17 @@ Partial Public Class Form1
         ' With an empty list nothing starts and no control changes state.
         If ListView1.Items.Count > 0 Then
             converting = 1
-            Dim kontrol As Integer = 0
-            For i = kontrol To ListView1.Items.Count - 1
+            For i = 0 To ListView1.Items.Count - 1
                 ListView1.Items(i).Selected = False
             Next i
             ' Resetting to 0 keeps a leftover 100 from the last run from triggering the completion
             ' branch in Timer2 on its first tick.
             Label1.Text = 0
-            Dim szyz As String = "(" & FormatNumber(Label1.Text, 0) & "%)"
+            Dim percenttext As String = "(" & FormatNumber(Label1.Text, 0) & "%)"
             If Path.GetExtension(ListBox2.Items(0)).ToString.ToLower = ".gif" Then
-                szyz = ""
+                percenttext = ""
             End If
-            ListView1.Items(0).Text = "  >>> " & ListBox3.Items(0).ToString & " -- Converting to " & ToolStripDropDownButton1.Text & "... " & szyz
+            ListView1.Items(0).Text = "  >>> " & ListBox3.Items(0).ToString & " -- Converting to " & ToolStripDropDownButton1.Text & "... " & percenttext
             Timer3.Stop()
             Timer3.Start()
             ' Editing, selection, format and option controls stay disabled during a conversion;
@@ -381,8 +381,9 @@ Partial Public Class Form1
             ToolStripButton1.Enabled = False
             ToolStripDropDownButton1.Enabled = False
             ToolStripDropDownButton2.Enabled = False
-            ' Timer2 expects the converter's output under fn & "\temp\", on the same drive as tmp.
-            fn = Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted Files\"
+            ' Timer2 expects the converter's output under outputfolder & "\temp\", on the same drive
+            ' as tmp.
+            outputfolder = Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted Files\"
         End If
     End Sub
 #Region " Windows Form Designer generated code "

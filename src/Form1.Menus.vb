@@ -12,7 +12,7 @@ Partial Public Class Form1
         OpenFileDialog1.Filter = "All files (*.*)|*.*"
         Dim i As Integer
         Dim iresult As Long
-        Dim fileext, fileext2 As String, x As Integer, xx As Integer
+        Dim dupeitem, supported As String, x As Integer, xx As Integer
         iresult = OpenFileDialog1.ShowDialog
         ' A result of 2 is DialogResult.Cancel, so closing the dialog leaves the queue and panels
         ' untouched.
@@ -23,28 +23,28 @@ Partial Public Class Form1
         Panel5.Visible = False
         Label3.Visible = False
 
-        fileext2 = "0"
+        supported = "0"
         For i = 0 To OpenFileDialog1.FileNames.Length - 1
             ' Reset for each file so one file's result does not carry into the next.
-            fileext2 = "0"
+            supported = "0"
             For x = 0 To ListBox4.Items.Count - 1
                 If ListBox4.Items(x) = IO.Path.GetExtension(OpenFileDialog1.FileNames(i)).ToLower.Replace(".", "") Then
-                    fileext2 = "1"
+                    supported = "1"
                 End If
             Next
 
-            If fileext2 = "1" Then
+            If supported = "1" Then
                 ' Duplicates are found by comparing short paths, so the same file picked twice is
                 ' queued only once.
-                fileext = "0"
+                dupeitem = "0"
                 For xx = 0 To ListBox2.Items.Count - 1
                     ' A name typed with a different case reaches the same short path and is still
                     ' caught.
                     If ListBox2.Items(xx) = GetShortPath(OpenFileDialog1.FileNames(i)) Then
-                        fileext = "1"
+                        dupeitem = "1"
                     End If
                 Next
-                If fileext = "0" Then
+                If dupeitem = "0" Then
                     ' Two leading spaces are kept as padding in front of the name shown in the
                     ' list.
                     ListView1.Items.Add("  " & Dir(OpenFileDialog1.FileNames(i)))
@@ -57,7 +57,7 @@ Partial Public Class Form1
                     End If
                 End If
             End If
-            If fileext2 = "0" Then
+            If supported = "0" Then
                 MsgBox("Unsupported file:" & vbCrLf & vbCrLf & Dir(OpenFileDialog1.FileNames(i)), MsgBoxStyle.Critical)
             End If
         Next i
@@ -392,28 +392,28 @@ Partial Public Class Form1
     Private Sub UninstallAVCProToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UninstallAVCProToolStripMenuItem.Click
         On Error Resume Next
         ' DefaultButton2 makes No the default, so pressing Enter does not start the uninstall.
-        Dim kaldir As String = MsgBox("Would you like to uninstall AVC Professional from your computer?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, "Uninstall AVC Professional")
-        If kaldir = vbYes Then
+        Dim answer As String = MsgBox("Would you like to uninstall AVC Professional from your computer?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, "Uninstall AVC Professional")
+        If answer = vbYes Then
 
             ' Only the drive letter of TEMP is kept: for TEMP "C:\Temp", Split gives "C", and the
             ' folder becomes "C:\VelmeRel\...".
-            Dim fldie As String = Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files"
+            Dim folder As String = Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files"
             ' The recursive delete also removes the temp subfolder. When it succeeds, the per-file
             ' deletes below find nothing, and their errors are skipped.
-            IO.Directory.Delete(fldie, True)
+            IO.Directory.Delete(folder, True)
 
 
-            Dim diri As New IO.DirectoryInfo(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\temp")
-            Dim arrFil() As IO.FileInfo = diri.GetFiles()
-            Dim fili As IO.FileInfo
-            For Each fili In arrFil
-                IO.File.Delete(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\temp\" & fili.Name)
+            Dim di As New IO.DirectoryInfo(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\temp")
+            Dim aryFi() As IO.FileInfo = di.GetFiles()
+            Dim fi As IO.FileInfo
+            For Each fi In aryFi
+                IO.File.Delete(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\temp\" & fi.Name)
             Next
             IO.Directory.Delete(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\temp")
-            diri = New IO.DirectoryInfo(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files")
-            arrFil = diri.GetFiles()
-            For Each fili In arrFil
-                IO.File.Delete(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\" & fili.Name)
+            di = New IO.DirectoryInfo(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files")
+            aryFi = di.GetFiles()
+            For Each fi In aryFi
+                IO.File.Delete(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files\" & fi.Name)
             Next
             IO.Directory.Delete(Split(Environ("temp"), ":")(0) & ":\VelmeRel\AVC Professional\Converted files")
 

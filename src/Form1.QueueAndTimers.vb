@@ -15,15 +15,15 @@ Partial Public Class Form1
 
         If Label2.Text <> "-1" Then
             ' Only the drive letter is taken from the temp path. With temp on D:, the file checked
-            ' is D:\VelmeRel\AVC Professional\Converted files\<file2 name>-<file1
+            ' is D:\VelmeRel\AVC Professional\Converted files\<sourcefile name>-<outputfile
             ' name>.<lowercased format>.
-            If System.IO.File.Exists(Split(Environ("tmp"), ":")(0) + ":\VelmeRel\AVC Professional\Converted files\" + System.IO.Path.GetFileNameWithoutExtension(file2) + "-" + System.IO.Path.GetFileNameWithoutExtension(file1) + "." + ToolStripDropDownButton1.Text.ToLower) = 0 Then Exit Sub
+            If System.IO.File.Exists(Split(Environ("tmp"), ":")(0) + ":\VelmeRel\AVC Professional\Converted files\" + System.IO.Path.GetFileNameWithoutExtension(sourcefile) + "-" + System.IO.Path.GetFileNameWithoutExtension(outputfile) + "." + ToolStripDropDownButton1.Text.ToLower) = 0 Then Exit Sub
         End If
 
         If Label2.Text = "-1" Then
         Else
             Dim filelen As Long
-            filelen = FileSystem.FileLen(Split(Environ("tmp"), ":")(0) + ":\VelmeRel\AVC Professional\Converted files\" + System.IO.Path.GetFileNameWithoutExtension(file2) + "-" + System.IO.Path.GetFileNameWithoutExtension(file1) + "." + ToolStripDropDownButton1.Text.ToLower)
+            filelen = FileSystem.FileLen(Split(Environ("tmp"), ":")(0) + ":\VelmeRel\AVC Professional\Converted files\" + System.IO.Path.GetFileNameWithoutExtension(sourcefile) + "-" + System.IO.Path.GetFileNameWithoutExtension(outputfile) + "." + ToolStripDropDownButton1.Text.ToLower)
             ' The queue head counts as finished only when the output file's length equals the
             ' value held in Label2. Any other size waits for a later tick. A Label2 of "-1" skips
             ' both checks.
@@ -46,7 +46,7 @@ Partial Public Class Form1
             FileSystem.Kill(Environ("tmp") + "\avcpro32\duration.txt")
         End If
 
-        Dim temp2 As String
+        Dim percenttext As String
 
         ' The four lists are parallel: index i in each one describes the same queued file. Every
         ' removal must take the same index from all four.
@@ -56,11 +56,11 @@ Partial Public Class Form1
         ListBox3.Items.RemoveAt(0)
         Label1.Text = 0
 
-        temp2 = "(" & FormatNumber(Label1.Text, 0) & "%)"
+        percenttext = "(" & FormatNumber(Label1.Text, 0) & "%)"
         ' When the next entry in ListBox2 ends in .gif, no percentage is shown.
-        If System.IO.Path.GetExtension(ListBox2.Items.Item(0)).ToString.ToLower = ".gif" Then temp2 = ""
+        If System.IO.Path.GetExtension(ListBox2.Items.Item(0)).ToString.ToLower = ".gif" Then percenttext = ""
 
-        ListView1.Items.Item(0).Text = "  >>> " & ListBox3.Items.Item(0).ToString & " -- Converting to " & ToolStripDropDownButton1.Text & "... " & temp2
+        ListView1.Items.Item(0).Text = "  >>> " & ListBox3.Items.Item(0).ToString & " -- Converting to " & ToolStripDropDownButton1.Text & "... " & percenttext
         Label2.Text = 0
 
         ' The count is read after the head was removed, so zero means the last file just finished

@@ -28,14 +28,14 @@ Partial Public Class Form1
         Dim vcodepre12 As String
         Dim vcodepre13 As String
         Dim vcodepre14 As String
-        Dim field As String
+        Dim duration As String
         Dim reszpre1 As String
         Dim reszpre2 As String
         ' MkDir on a folder that already exists does not stop the run: its error is skipped.
         On Error Resume Next
-        MkDir(fn)
-        MkDir(fn & "temp")
-        Dim di As New DirectoryInfo(fn & "temp")
+        MkDir(outputfolder)
+        MkDir(outputfolder & "temp")
+        Dim di As New DirectoryInfo(outputfolder & "temp")
         di.Attributes = FileAttributes.Hidden
         ' Any later error, such as an empty ListBox2 or a duration box whose text is no number,
         ' stops the conversion as an encoder failure does, before run.bat and the reader start.
@@ -61,16 +61,16 @@ Partial Public Class Form1
             Kill(Environ("tmp") & "\avcpro32\duration.txt")
         End If
 
-        file1 = ListBox2.Items.Item(0).ToString
-        file2 = ListBox6.Items.Item(0).ToString
+        outputfile = ListBox2.Items.Item(0).ToString
+        sourcefile = ListBox6.Items.Item(0).ToString
 
-        file1 = Dir(file1, FileAttribute.Normal).ToString.Replace(System.IO.Path.GetExtension(ListBox2.Items.Item(0)).ToString, ".EXTENSION")
-        file1 = file1.Replace(".EXTENSION", "-" & Date.Now.Day.ToString & Date.Now.Month.ToString & "" & Mid(Date.Now.Year, 3, 2) & "" & Date.Now.Hour.ToString & Date.Now.Minute.ToString & Date.Now.Second.ToString & ".EXTENSION")
+        outputfile = Dir(outputfile, FileAttribute.Normal).ToString.Replace(System.IO.Path.GetExtension(ListBox2.Items.Item(0)).ToString, ".EXTENSION")
+        outputfile = outputfile.Replace(".EXTENSION", "-" & Date.Now.Day.ToString & Date.Now.Month.ToString & "" & Mid(Date.Now.Year, 3, 2) & "" & Date.Now.Hour.ToString & Date.Now.Minute.ToString & Date.Now.Second.ToString & ".EXTENSION")
         ' The output name is only a timestamp: day, month, two-digit year, hour, minute and
         ' second, none zero-padded. Day 1 of month 12 and day 11 of month 2 both start "112", so
         ' different moments can produce the same name. ".EXTENSION" stays a placeholder until a
         ' format branch below replaces it.
-        file1 = Date.Now.Day.ToString & Date.Now.Month.ToString & "" & Mid(Date.Now.Year, 3, 2) & "" & Date.Now.Hour.ToString & Date.Now.Minute.ToString & Date.Now.Second.ToString & ".EXTENSION"
+        outputfile = Date.Now.Day.ToString & Date.Now.Month.ToString & "" & Mid(Date.Now.Year, 3, 2) & "" & Date.Now.Hour.ToString & Date.Now.Minute.ToString & Date.Now.Second.ToString & ".EXTENSION"
 
 
         vcodepre1 = ""
@@ -92,7 +92,7 @@ Partial Public Class Form1
         vcodepre14 = ""
         reszpre1 = ""
         reszpre2 = ""
-        field = ""
+        duration = ""
 
         ' Each option3 choice opens a quoted filter chain of two overlays. The first places input
         ' 1 (image0.png) at a corner. The second places the logo 20 px inside another corner; for
@@ -161,21 +161,21 @@ Partial Public Class Form1
         ' multiplied by 60 or 3600, so "2" minutes gives 120.
         If option2a.Checked = False Then
             If option2b.Checked = True Then
-                field = ToolStripTextBox1.Text
-                field = System.Text.RegularExpressions.Regex.Replace(field, "[^0-9.:]", "")
+                duration = ToolStripTextBox1.Text
+                duration = System.Text.RegularExpressions.Regex.Replace(duration, "[^0-9.:]", "")
                 ' Text with none of these leaves no length: an error, as text that is no number
                 ' is in boxes 2 and 3.
-                If field = "" Then Err.Raise(13)
+                If duration = "" Then Err.Raise(13)
             End If
             If option2c.Checked = True Then
-                field = (ToolStripTextBox2.Text * 60)
+                duration = (ToolStripTextBox2.Text * 60)
             End If
             If option2d.Checked = True Then
-                field = (ToolStripTextBox3.Text * 3600)
+                duration = (ToolStripTextBox3.Text * 3600)
             End If
             ' vcodepre11 is appended after the codec options in every preset, so -t acts on the
             ' output rather than the inputs.
-            vcodepre11 = vcodepre11 & " -t " & field & " "
+            vcodepre11 = vcodepre11 & " -t " & duration & " "
         End If
 
         ' An effect-free chain without option4 leaves an empty quoted filter. Removing it reduces
@@ -370,7 +370,7 @@ Partial Public Class Form1
 
 
         ' Each matching format branch writes its own command into this one file. The first match
-        ' replaces ".EXTENSION" in file1, so any later match finds no placeholder and keeps the
+        ' replaces ".EXTENSION" in outputfile, so any later match finds no placeholder and keeps the
         ' extension already set.
         Using runbat As New StreamWriter(Environ("tmp") & "\avcpro32\run.bat")
 
@@ -397,22 +397,22 @@ Partial Public Class Form1
                 backgroundimage = " -i """ & Environ("tmp") & "\image0.png"" "
             End If
 
-            Dim logovfr As String
-            logovfr = ""
+            Dim logo As String
+            logo = ""
 
             ' The default logo is used unless option3b to option3e select their own file.
-            logovfr = Chr(34) & Environ("tmp") & "\avcpro32\trial-edition.png" & Chr(34)
+            logo = Chr(34) & Environ("tmp") & "\avcpro32\trial-edition.png" & Chr(34)
             If option3b.Checked = True Then
-                logovfr = Chr(34) & Environ("tmp") & "\avcpro32\trial-edition2.png" & Chr(34)
+                logo = Chr(34) & Environ("tmp") & "\avcpro32\trial-edition2.png" & Chr(34)
             End If
             If option3c.Checked = True Then
-                logovfr = Chr(34) & Environ("tmp") & "\avcpro32\trial-edition3.png" & Chr(34)
+                logo = Chr(34) & Environ("tmp") & "\avcpro32\trial-edition3.png" & Chr(34)
             End If
             If option3d.Checked = True Then
-                logovfr = Chr(34) & Environ("tmp") & "\avcpro32\trial-edition4.png" & Chr(34)
+                logo = Chr(34) & Environ("tmp") & "\avcpro32\trial-edition4.png" & Chr(34)
             End If
             If option3e.Checked = True Then
-                logovfr = Chr(34) & Environ("tmp") & "\avcpro32\trial-edition5.png" & Chr(34)
+                logo = Chr(34) & Environ("tmp") & "\avcpro32\trial-edition5.png" & Chr(34)
             End If
 
             If option4.Checked = False Then
@@ -420,70 +420,70 @@ Partial Public Class Form1
             End If
 
             If ToolStripDropDownButton1.Text.IndexOf("mp3") > -1 Then
-                file1 = file1.Replace(".EXTENSION", ".mp3")
+                outputfile = outputfile.Replace(".EXTENSION", ".mp3")
                 ' The encoder's stderr is redirected into progress.txt, the file cleared at the
                 ' start of this method.
-                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i " & logovfr & " -y " & acodepre1 & Chr(34) & fn & "\temp\" & file1 & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
+                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i " & logo & " -y " & acodepre1 & Chr(34) & outputfolder & "\temp\" & outputfile & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
             End If
             If ToolStripDropDownButton1.Text.IndexOf("avi") > -1 Then
-                file1 = file1.Replace(".EXTENSION", ".avi")
-                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i " & logovfr & "  -y " & vcodepre1 & Chr(34) & fn & "\temp\" & file1 & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
+                outputfile = outputfile.Replace(".EXTENSION", ".avi")
+                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i " & logo & "  -y " & vcodepre1 & Chr(34) & outputfolder & "\temp\" & outputfile & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
             End If
             If ToolStripDropDownButton1.Text.IndexOf("wmv") > -1 Then
-                file1 = file1.Replace(".EXTENSION", ".wmv")
-                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logovfr & "  -y " & vcodepre2 & Chr(34) & fn & "\temp\" & file1 & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
+                outputfile = outputfile.Replace(".EXTENSION", ".wmv")
+                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logo & "  -y " & vcodepre2 & Chr(34) & outputfolder & "\temp\" & outputfile & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
             End If
             If ToolStripDropDownButton1.Text.IndexOf("gif") > -1 Then
-                file1 = file1.Replace(".EXTENSION", ".gif")
-                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logovfr & "  -y " & vcodepre3 & Chr(34) & fn & "\temp\" & file1 & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
+                outputfile = outputfile.Replace(".EXTENSION", ".gif")
+                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logo & "  -y " & vcodepre3 & Chr(34) & outputfolder & "\temp\" & outputfile & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
             End If
             If ToolStripDropDownButton1.Text.IndexOf("wav") > -1 Then
-                file1 = file1.Replace(".EXTENSION", ".wav")
-                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logovfr & "  -y " & acodepre2 & Chr(34) & fn & "\temp\" & file1 & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
+                outputfile = outputfile.Replace(".EXTENSION", ".wav")
+                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logo & "  -y " & acodepre2 & Chr(34) & outputfolder & "\temp\" & outputfile & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
             End If
             If ToolStripDropDownButton1.Text.IndexOf("wma") > -1 Then
-                file1 = file1.Replace(".EXTENSION", ".wma")
-                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logovfr & "  -y " & acodepre3 & Chr(34) & fn & "\temp\" & file1 & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
+                outputfile = outputfile.Replace(".EXTENSION", ".wma")
+                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logo & "  -y " & acodepre3 & Chr(34) & outputfolder & "\temp\" & outputfile & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
             End If
             If ToolStripDropDownButton1.Text.IndexOf("flv") > -1 Then
-                file1 = file1.Replace(".EXTENSION", ".flv")
-                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logovfr & "  -y " & vcodepre4 & Chr(34) & fn & "\temp\" & file1 & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
+                outputfile = outputfile.Replace(".EXTENSION", ".flv")
+                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logo & "  -y " & vcodepre4 & Chr(34) & outputfolder & "\temp\" & outputfile & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
             End If
             If ToolStripDropDownButton1.Text.IndexOf("swf") > -1 Then
-                file1 = file1.Replace(".EXTENSION", ".swf")
-                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logovfr & "  -y " & vcodepre5 & Chr(34) & fn & "\temp\" & file1 & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
+                outputfile = outputfile.Replace(".EXTENSION", ".swf")
+                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logo & "  -y " & vcodepre5 & Chr(34) & outputfolder & "\temp\" & outputfile & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
             End If
             If ToolStripDropDownButton1.Text.IndexOf("mov") > -1 Then
-                file1 = file1.Replace(".EXTENSION", ".mov")
-                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logovfr & "  -y " & vcodepre6 & Chr(34) & fn & "\temp\" & file1 & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
+                outputfile = outputfile.Replace(".EXTENSION", ".mov")
+                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logo & "  -y " & vcodepre6 & Chr(34) & outputfolder & "\temp\" & outputfile & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
             End If
             If ToolStripDropDownButton1.Text.IndexOf("3gp") > -1 Then
-                file1 = file1.Replace(".EXTENSION", ".3gp")
-                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logovfr & "  -y " & vcodepre7 & Chr(34) & fn & "\temp\" & file1 & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
+                outputfile = outputfile.Replace(".EXTENSION", ".3gp")
+                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logo & "  -y " & vcodepre7 & Chr(34) & outputfolder & "\temp\" & outputfile & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
             End If
             If ToolStripDropDownButton1.Text.IndexOf("mpg") > -1 Then
-                file1 = file1.Replace(".EXTENSION", ".mpg")
-                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logovfr & "  -y " & vcodepre8 & Chr(34) & fn & "\temp\" & file1 & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
+                outputfile = outputfile.Replace(".EXTENSION", ".mpg")
+                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logo & "  -y " & vcodepre8 & Chr(34) & outputfolder & "\temp\" & outputfile & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
             End If
             If MP4ToolStripMenuItem.Checked = True Then
-                file1 = file1.Replace(".EXTENSION", ".mp4")
-                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logovfr & "  -y " & vcodepre9 & Chr(34) & fn & "\temp\" & file1 & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
+                outputfile = outputfile.Replace(".EXTENSION", ".mp4")
+                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logo & "  -y " & vcodepre9 & Chr(34) & outputfolder & "\temp\" & outputfile & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
             End If
             If ToolStripDropDownButton1.Text.IndexOf("jpg") > -1 Then
-                file1 = file1.Replace(".EXTENSION", ".jpg")
-                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logovfr & "  -y " & vcodepre10 & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34) & vbCrLf & "jpg 2>" & Chr(34))
+                outputfile = outputfile.Replace(".EXTENSION", ".jpg")
+                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logo & "  -y " & vcodepre10 & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34) & vbCrLf & "jpg 2>" & Chr(34))
             End If
             If MP4WindowsPhoneToolStripMenuItem.Checked = True Then
-                file1 = file1.Replace(".EXTENSION", ".mp4")
-                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logovfr & "  -y " & vcodepre12 & Chr(34) & fn & "\temp\" & file1 & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
+                outputfile = outputfile.Replace(".EXTENSION", ".mp4")
+                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logo & "  -y " & vcodepre12 & Chr(34) & outputfolder & "\temp\" & outputfile & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
             End If
             If MP4iPhoneToolStripMenuItem.Checked = True Then
-                file1 = file1.Replace(".EXTENSION", ".mp4")
-                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logovfr & "  -y " & vcodepre13 & Chr(34) & fn & "\temp\" & file1 & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
+                outputfile = outputfile.Replace(".EXTENSION", ".mp4")
+                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logo & "  -y " & vcodepre13 & Chr(34) & outputfolder & "\temp\" & outputfile & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
             End If
             If MP4SonyPSPToolStripMenuItem.Checked = True Then
-                file1 = file1.Replace(".EXTENSION", ".mp4")
-                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logovfr & "  -y " & vcodepre14 & Chr(34) & fn & "\temp\" & file1 & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
+                outputfile = outputfile.Replace(".EXTENSION", ".mp4")
+                runbat.Write(Chr(34) & Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\c.exe" & Chr(34) & " -i " & Chr(34) & GetShortPath(ListBox2.Items(0)) & Chr(34) & backgroundimage & " -i  " & logo & "  -y " & vcodepre14 & Chr(34) & outputfolder & "\temp\" & outputfile & Chr(34) & " 2>" & Chr(34) & Environ("tmp") & "\avcpro32\progress.txt" & Chr(34))
             End If
         End Using
         ' With a trim, the reader gets the same length: for vcodepre11 = " -t 120 ", the split

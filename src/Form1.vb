@@ -37,9 +37,9 @@ Partial Public Class Form1
     Private processing As Long = 0
     Private canceling As Long = 0
     Private converting As Long = 0
-    Private fn As String = ""
-    Private file1 As String = ""
-    Private file2 As String = ""
+    Private outputfolder As String = ""
+    Private outputfile As String = ""
+    Private sourcefile As String = ""
 
     ''' <summary>
     ''' SetWindowTheme affects only the window whose handle is passed. The control's handle must
