@@ -36,7 +36,7 @@ Partial Public Class Form1
         Dim temp As Integer
         temp = 0
         If w And &H8000 Then temp = &H4000
-        HiByte = CByte((w And &H7FFE) \ CLng(256) Or (temp \ CLng(128)))
+        HiByte = CByte((w And &H7FFE) \ 256 Or (temp \ 128))
     End Function
 
     ''' <summary>
@@ -46,9 +46,9 @@ Partial Public Class Form1
     Public Function HiWord(ByVal dw As Long) As Integer
         ' \ rounds toward zero, so a negative value whose low word is not zero needs one less.
         If dw < 0 And (dw And &HFFFF) <> 0 Then
-            HiWord = dw \ CLng(65536) - 1
+            HiWord = dw \ 65536 - 1
         Else
-            HiWord = dw \ CLng(65536)
+            HiWord = dw \ 65536
         End If
     End Function
 

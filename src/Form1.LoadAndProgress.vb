@@ -231,7 +231,7 @@ Partial Public Class Form1
         On Error GoTo 0
         ' WM_CHANGEUISTATE with UIS_SET and UISF_HIDEFOCUS (both 1) hides focus rectangles in the
         ' list.
-        Call SendMessage(ListView1.Handle, WM_CHANGEUISTATE, MakeLong(1, 1), 0)
+        Call SendMessage(ListView1.Handle, WM_CHANGEUISTATE, MakeLong(UIS_SET, UISF_HIDEFOCUS), 0)
         ListBox4.Items.Add("avi")
         ListBox4.Items.Add("wmv")
         ListBox4.Items.Add("mp3")
@@ -271,7 +271,7 @@ Partial Public Class Form1
             ' Failure is signalled by "-1" anywhere in the text. It passes the IsNumeric and >100
             ' checks above, so it must be tested here. The error text comes from the first
             ' ListBox6 entry.
-            If progress.ToString.IndexOf("-1") > -1 Then
+            If progress.IndexOf("-1") > -1 Then
                 ToolStripButton22.PerformClick()
                 MsgBox("There was a problem with the conversion." & vbCrLf & "Cannot convert your file to " & ToolStripDropDownButton1.Text & "." & vbCrLf & vbCrLf & ListBox6.Items.Item(0), MsgBoxStyle.Exclamation)
                 Exit Sub
@@ -328,7 +328,7 @@ Partial Public Class Form1
             End If
             Dim percenttext As String = "(" & FormatNumber(Label1.Text, 0) & "%)"
             ' When the first ListBox2 entry ends in .gif, the row shows no percentage.
-            If Path.GetExtension(ListBox2.Items(0)).ToString.ToLower = ".gif" Then
+            If Path.GetExtension(ListBox2.Items(0)).ToLower = ".gif" Then
                 percenttext = ""
             End If
             ListView1.Items(0).Text = "  >>> " & ListBox3.Items(0).ToString & " -- Converting to " & ToolStripDropDownButton1.Text & "... " & percenttext
@@ -364,7 +364,7 @@ Partial Public Class Form1
             ' branch in Timer2 on its first tick.
             Label1.Text = 0
             Dim percenttext As String = "(" & FormatNumber(Label1.Text, 0) & "%)"
-            If Path.GetExtension(ListBox2.Items(0)).ToString.ToLower = ".gif" Then
+            If Path.GetExtension(ListBox2.Items(0)).ToLower = ".gif" Then
                 percenttext = ""
             End If
             ListView1.Items(0).Text = "  >>> " & ListBox3.Items(0).ToString & " -- Converting to " & ToolStripDropDownButton1.Text & "... " & percenttext

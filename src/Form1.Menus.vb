@@ -14,9 +14,8 @@ Partial Public Class Form1
         Dim iresult As Long
         Dim dupeitem, supported As String, x As Integer, xx As Integer
         iresult = OpenFileDialog1.ShowDialog
-        ' A result of 2 is DialogResult.Cancel, so closing the dialog leaves the queue and panels
-        ' untouched.
-        If iresult = 2 Then
+        ' Closing the dialog leaves the queue and panels untouched.
+        If iresult = DialogResult.Cancel Then
             Exit Sub
         End If
         unhighlightlist()

@@ -17,7 +17,7 @@ Partial Public Class Form1
             ' Only the drive letter is taken from the temp path. With temp on D:, the file checked
             ' is D:\VelmeRel\AVC Professional\Converted files\<sourcefile name>-<outputfile
             ' name>.<lowercased format>.
-            If System.IO.File.Exists(Split(Environ("tmp"), ":")(0) + ":\VelmeRel\AVC Professional\Converted files\" + System.IO.Path.GetFileNameWithoutExtension(sourcefile) + "-" + System.IO.Path.GetFileNameWithoutExtension(outputfile) + "." + ToolStripDropDownButton1.Text.ToLower) = 0 Then Exit Sub
+            If System.IO.File.Exists(Split(Environ("tmp"), ":")(0) + ":\VelmeRel\AVC Professional\Converted files\" + System.IO.Path.GetFileNameWithoutExtension(sourcefile) + "-" + System.IO.Path.GetFileNameWithoutExtension(outputfile) + "." + ToolStripDropDownButton1.Text.ToLower) = False Then Exit Sub
         End If
 
         If Label2.Text = "-1" Then
@@ -58,7 +58,7 @@ Partial Public Class Form1
 
         percenttext = "(" & FormatNumber(Label1.Text, 0) & "%)"
         ' When the next entry in ListBox2 ends in .gif, no percentage is shown.
-        If System.IO.Path.GetExtension(ListBox2.Items.Item(0)).ToString.ToLower = ".gif" Then percenttext = ""
+        If System.IO.Path.GetExtension(ListBox2.Items.Item(0)).ToLower = ".gif" Then percenttext = ""
 
         ListView1.Items.Item(0).Text = "  >>> " & ListBox3.Items.Item(0).ToString & " -- Converting to " & ToolStripDropDownButton1.Text & "... " & percenttext
         Label2.Text = 0
@@ -517,7 +517,7 @@ Partial Public Class Form1
         For m = 0 To (ListView1.Items.Count - 1)
             ListView1.Items.Item(m).Selected = True
         Next
-        SendMessage(ListView1.Handle, WM_CHANGEUISTATE, MakeLong(1, 1), 0)
+        SendMessage(ListView1.Handle, WM_CHANGEUISTATE, MakeLong(UIS_SET, UISF_HIDEFOCUS), 0)
 
     End Sub
 

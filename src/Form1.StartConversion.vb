@@ -64,7 +64,7 @@ Partial Public Class Form1
         outputfile = ListBox2.Items.Item(0).ToString
         sourcefile = ListBox6.Items.Item(0).ToString
 
-        outputfile = Dir(outputfile, FileAttribute.Normal).ToString.Replace(System.IO.Path.GetExtension(ListBox2.Items.Item(0)).ToString, ".EXTENSION")
+        outputfile = Dir(outputfile, FileAttribute.Normal).Replace(System.IO.Path.GetExtension(ListBox2.Items.Item(0)), ".EXTENSION")
         outputfile = outputfile.Replace(".EXTENSION", "-" & Date.Now.Day.ToString & Date.Now.Month.ToString & "" & Mid(Date.Now.Year, 3, 2) & "" & Date.Now.Hour.ToString & Date.Now.Minute.ToString & Date.Now.Second.ToString & ".EXTENSION")
         ' The output name is only a timestamp: day, month, two-digit year, hour, minute and
         ' second, none zero-padded. Day 1 of month 12 and day 11 of month 2 both start "112", so
@@ -489,13 +489,13 @@ Partial Public Class Form1
         ' With a trim, the reader gets the same length: for vcodepre11 = " -t 120 ", the split
         ' yields "120 ".
         If InStr(vcodepre11, "-t", CompareMethod.Binary) > 0 Then
-            Shell(Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\read.exe -t " & Split(vcodepre11, " -t ")(1), 0)
+            Shell(Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\read.exe -t " & Split(vcodepre11, " -t ")(1), AppWinStyle.Hide)
         Else
-            Shell(Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\read.exe", 0)
+            Shell(Split(Environ("tmp"), ":")(0) & ":\VelmeRel\AVC Professional\read.exe", AppWinStyle.Hide)
         End If
-        ' Shell with style 0 starts the batch hidden and returns at once. The reader is launched
-        ' before the encoder.
-        Shell(Environ("tmp") & "\avcpro32\run.bat", 0)
+        ' Shell with AppWinStyle.Hide starts the batch hidden and returns at once. The reader is
+        ' launched before the encoder.
+        Shell(Environ("tmp") & "\avcpro32\run.bat", AppWinStyle.Hide)
 
         ' Stopping before starting restarts the timer's interval from now.
         Timer2.Stop()
